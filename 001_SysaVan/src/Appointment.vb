@@ -28,7 +28,7 @@ Public Class Appointment
     'GUID
     Private mGUID As Guid
     'SeriesGUID
-    Private mSeriesGUID As Guid   ' if a single appointment = GUID, otherwise 'pointer to series
+    Private mSeriesGUID As Guid   ' Guid.Empty (stored as NULL) for a single appointment, otherwise 'pointer to series
     ' Alert Type
     Private mAlertType As e_AlertType = e_AlertType.eAT_None
     ' Deleted
@@ -250,14 +250,14 @@ Public Class Appointment
     '
     Friend Sub ToDataRow(ByVal pRow As DataRow)
         ' Id is never written here, and Dirty is left as it is. ChangedAt gets the current time,
-        ' not the loaded value.
+        ' not the loaded value. A single appointment keeps SeriesGUID NULL.
         With pRow
             .Item("ThisDay") = mThisDay
             .Item("StartTime") = mStartTime
             .Item("EndTime") = mEndTime
             .Item("Text") = mText
             .Item("ItemGUID") = mGUID
-            .Item("SeriesGUID") = mSeriesGUID
+            .Item("SeriesGUID") = If(mSeriesGUID = Guid.Empty, DBNull.Value, CObj(mSeriesGUID))
             .Item("Priority") = mPriority
             .Item("Group") = mGroup
             .Item("AlertType") = mAlertType

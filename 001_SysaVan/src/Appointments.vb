@@ -38,7 +38,7 @@ Public Class Appointments
         mParDeleteSeriesGUID = DBHelper.NewDBCommandParameter
         With mParDeleteSeriesGUID
             .SourceColumn = "SeriesGUID"
-            .ParameterName = "@SeriesGUID"
+            .ParameterName = "@SeriesGuid"
         End With
 
         mCommandSelectOneDay = DBHelper.NewDBCommand
@@ -209,7 +209,7 @@ Public Class Appointments
                 Case Appointment.e_AppointmentType.eAT_Monthly
                     vInterval = "m"
                 Case Appointment.e_AppointmentType.eAT_Yearly
-                    vInterval = "y"
+                    vInterval = "yyyy"
                 Case Appointment.e_AppointmentType.eAT_MoFr
                     vInterval = "d"
                     vDayFilter = 1

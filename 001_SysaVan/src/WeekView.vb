@@ -1,4 +1,5 @@
 Public Class WeekView
+    Implements iLocalisation
 
 #Region "Private Constants"
     Private Const mClassName As String = ".WeekView."
@@ -51,8 +52,9 @@ Public Class WeekView
             Dim lWeek As Integer = Helper.WeekISO(Value)
             Dim lYear As Integer = Value.Year
             ' ISO week 1 can start in late December, so those days belong to the next year's week
-            ' 1 and the year must move forward.
+            ' 1 and the year must move forward; early-January days of the last week move back.
             If lWeek = 1 AndAlso Value.Month = 12 Then lYear += 1
+            If lWeek >= 52 AndAlso Value.Month = 1 Then lYear -= 1
             Dim lFirstDayOfWeek As Date = Helper.FirstMondayOfWeek(lYear, lWeek)
             ' Week and year are joined with no separator, so FormatWeekPart must supply it. With
             ' the defaults, week 5 of 2025 shows "05 .KW, 2025".
@@ -156,7 +158,7 @@ Public Class WeekView
 
 #Region "Public Functions"
 
-    Public Sub ChangeLanguage()
+    Public Sub ChangeLanguage() Implements iLocalisation.ChangeLanguage
     End Sub
 
     Public Sub Init()

@@ -1,0 +1,284 @@
+Option Explicit On
+''' <summary>
+''' One day of the week view: its header and a grid of the day's appointments.
+''' </summary>
+Public Class DayView
+    Implements iLocalisation
+
+#Region "Private Attributes"
+    Private mActDate As Date
+    Private mAllowChanges As Boolean = True
+    Private mColorWeekday As Color = Color.Black
+    Private mColorSaturday As Color = Color.Gray
+    Private mColorSunday As Color = Color.Red
+    Private mFormatDayPart As String = "D"
+    Private mFormatWeekPart As String = "\,## \.\K\W"
+    Private mShowWeek As Boolean
+    Private mStoreSettings As Boolean
+    Private mInitDone As Boolean
+    Private mLoading As Boolean
+    Private mGridSettings As GridSettings
+#End Region
+
+#Region "Public Properties"
+
+    ''' <summary>
+    ''' The day shown; its appointments are read only once Init is done.
+    ''' </summary>
+    Public Property ActDate() As Date
+        Get
+            Return mActDate
+        End Get
+        Set(ByVal Value As Date)
+            mActDate = Value.Date
+            ShowHeader()
+            If mInitDone Then LoadItems()
+        End Set
+    End Property
+
+    Public Property AllowChanges() As Boolean
+        Get
+            Return mAllowChanges
+        End Get
+        Set(ByVal Value As Boolean)
+            mAllowChanges = Value
+            dgvItems.ReadOnly = Not Value
+            dgvItems.AllowUserToAddRows = Value
+            dgvItems.AllowUserToDeleteRows = Value
+        End Set
+    End Property
+
+    Public Property ColorWeekday() As Color
+        Get
+            Return mColorWeekday
+        End Get
+        Set(ByVal Value As Color)
+            mColorWeekday = Value
+            ShowHeader()
+        End Set
+    End Property
+
+    Public Property ColorSaturday() As Color
+        Get
+            Return mColorSaturday
+        End Get
+        Set(ByVal Value As Color)
+            mColorSaturday = Value
+            ShowHeader()
+        End Set
+    End Property
+
+    Public Property ColorSunday() As Color
+        Get
+            Return mColorSunday
+        End Get
+        Set(ByVal Value As Color)
+            mColorSunday = Value
+            ShowHeader()
+        End Set
+    End Property
+
+    Public Property FormatDayPart() As String
+        Get
+            Return mFormatDayPart
+        End Get
+        Set(ByVal Value As String)
+            mFormatDayPart = Value
+            ShowHeader()
+        End Set
+    End Property
+
+    Public Property FormatWeekPart() As String
+        Get
+            Return mFormatWeekPart
+        End Get
+        Set(ByVal Value As String)
+            mFormatWeekPart = Value
+            ShowHeader()
+        End Set
+    End Property
+
+    Public Property ShowWeek() As Boolean
+        Get
+            Return mShowWeek
+        End Get
+        Set(ByVal Value As Boolean)
+            mShowWeek = Value
+            ShowHeader()
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Keeps the grid's column layout with GridSettings: restored in Init, saved in ShutDown.
+    ''' </summary>
+    Public Property StoreSettings() As Boolean
+        Get
+            Return mStoreSettings
+        End Get
+        Set(ByVal Value As Boolean)
+            mStoreSettings = Value
+        End Set
+    End Property
+
+#End Region
+
+#Region "Public Functions"
+
+    Public Sub Init(ByVal pMode As String)
+        colGroup.DataSource = gCalendar.Groups
+        ChangeLanguage()
+        If mStoreSettings Then mGridSettings = New GridSettings(dgvItems, Me.Name)
+        mInitDone = True
+        LoadItems()
+    End Sub
+
+    Public Sub ShutDown()
+        If mGridSettings Is Nothing Then Exit Sub
+        mGridSettings.Save()
+        mGridSettings.Dispose()
+        mGridSettings = Nothing
+    End Sub
+
+    Public Sub ChangeLanguage() Implements iLocalisation.ChangeLanguage
+        colStart.HeaderText = gCalendar.Localisation.Text(310)
+        colEnd.HeaderText = gCalendar.Localisation.Text(311)
+        colText.HeaderText = gCalendar.Localisation.Text(312)
+        colGroup.HeaderText = gCalendar.Localisation.Text(313)
+        mnuSeries.Text = gCalendar.Localisation.Text(314)
+        ShowHeader()
+    End Sub
+
+#End Region
+
+#Region "Private subs"
+
+    Private Sub ShowHeader()
+        lblDay.Text = Format(mActDate, mFormatDayPart)
+        If mShowWeek Then lblDay.Text &= Format(Helper.WeekISO(mActDate), mFormatWeekPart)
+        Select Case mActDate.DayOfWeek
+            Case DayOfWeek.Sunday : lblDay.ForeColor = mColorSunday
+            Case DayOfWeek.Saturday : lblDay.ForeColor = mColorSaturday
+            Case Else : lblDay.ForeColor = mColorWeekday
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Fills the grid with the day's appointments in start-time order; each row's Tag is the
+    ''' appointment's ItemGUID.
+    ''' </summary>
+    Private Sub LoadItems()
+        mLoading = True
+        Try
+            dgvItems.Rows.Clear()
+            For Each lRow As DataRow In gCalendar.Appointments.ItemsOneDay(mActDate).Rows
+                Dim lItem As New Appointment
+                lItem.FromDataRow(lRow)
+                Dim lIndex As Integer = dgvItems.Rows.Add(lItem.StartTime, lItem.EndTime, lItem.Text, CLng(lItem.Group))
+                dgvItems.Rows(lIndex).Tag = lItem.ItemGUID
+            Next
+        Finally
+            mLoading = False
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows the new state in all days of the week, after a series was added or deleted.
+    ''' </summary>
+    Private Sub RefreshWeek()
+        Dim lParent As Control = Me.Parent
+        While lParent IsNot Nothing AndAlso Not TypeOf lParent Is WeekView
+            lParent = lParent.Parent
+        End While
+        If lParent Is Nothing Then
+            LoadItems()
+        Else
+            DirectCast(lParent, WeekView).UpdateDisplay()
+        End If
+    End Sub
+
+    Private Function StoredItem(ByVal pRow As DataGridViewRow) As Appointment
+        If pRow.Tag Is Nothing Then Return Nothing
+        Return gCalendar.Appointments.ItemByGuid(DirectCast(pRow.Tag, Guid))
+    End Function
+
+#End Region
+
+#Region "Private Events"
+
+    Private Sub dgvItems_DefaultValuesNeeded(ByVal sender As Object, ByVal e As DataGridViewRowEventArgs) Handles dgvItems.DefaultValuesNeeded
+        If gCalendar.DefaultGroup <> 0 Then e.Row.Cells(colGroup.Index).Value = CLng(gCalendar.DefaultGroup)
+    End Sub
+
+    ''' <summary>
+    ''' Stores a row as soon as one of its cells changes: a stored one under its ItemGUID, a new
+    ''' one as a new appointment on ActDate.
+    ''' </summary>
+    Private Sub dgvItems_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvItems.CellValueChanged
+        If mLoading OrElse e.RowIndex < 0 Then Exit Sub
+        Try
+            Dim lRow As DataGridViewRow = dgvItems.Rows(e.RowIndex)
+            Dim lItem As Appointment = StoredItem(lRow)
+            If lItem Is Nothing Then
+                lItem = New Appointment
+                lItem.ThisDay = mActDate
+            End If
+            If lRow.Cells(colStart.Index).Value IsNot Nothing Then lItem.StartTime = CDate(lRow.Cells(colStart.Index).Value)
+            If lRow.Cells(colEnd.Index).Value IsNot Nothing Then lItem.EndTime = CDate(lRow.Cells(colEnd.Index).Value)
+            lItem.Text = CStr(lRow.Cells(colText.Index).Value & "")
+            If lRow.Cells(colGroup.Index).Value IsNot Nothing Then lItem.Group = CInt(lRow.Cells(colGroup.Index).Value)
+            lItem.StoreData()
+            lRow.Tag = lItem.ItemGUID
+        Catch ex As Exception
+            Helper.ShowErr(ex)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Deletes through Appointments.DeleteItem; the row stays when that returns False. A series
+    ''' delete may remove other days' entries too, so the whole week is shown anew.
+    ''' </summary>
+    Private Sub dgvItems_UserDeletingRow(ByVal sender As Object, ByVal e As DataGridViewRowCancelEventArgs) Handles dgvItems.UserDeletingRow
+        Try
+            Dim lItem As Appointment = StoredItem(e.Row)
+            If lItem Is Nothing Then Exit Sub
+            e.Cancel = Not gCalendar.Appointments.DeleteItem(lItem)
+            If Not e.Cancel AndAlso lItem.SeriesGUID <> Guid.Empty Then
+                e.Cancel = True
+                BeginInvoke(New MethodInvoker(AddressOf RefreshWeek))
+            End If
+        Catch ex As Exception
+            e.Cancel = True
+            Helper.ShowErr(ex)
+        End Try
+    End Sub
+
+    Private Sub dgvItems_DataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles dgvItems.DataError
+        e.Cancel = True
+    End Sub
+
+    Private Sub mnuItem_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles mnuItem.Opening
+        e.Cancel = Not mAllowChanges OrElse dgvItems.CurrentRow Is Nothing OrElse dgvItems.CurrentRow.Tag Is Nothing
+    End Sub
+
+    ''' <summary>
+    ''' Repeats the current stored row as a series with the arguments that frmSeries asks for.
+    ''' </summary>
+    Private Sub mnuSeries_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSeries.Click
+        Try
+            Dim lItem As Appointment = StoredItem(dgvItems.CurrentRow)
+            If lItem Is Nothing Then Exit Sub
+            Using lForm As New frmSeries
+                lForm.dtpUpto.Value = mActDate.AddMonths(3)
+                If lForm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+                gCalendar.Appointments.ItemTable()
+                gCalendar.Appointments.AddSeries(lItem.RowID, lForm.SeriesType, CInt(lForm.nudInterval.Value), lForm.dtpUpto.Value.Date, CInt(lForm.nudNumber.Value))
+            End Using
+            RefreshWeek()
+        Catch ex As Exception
+            Helper.ShowErr(ex)
+        End Try
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' A control that shows its texts anew in the current language.
+''' </summary>
+Public Interface iLocalisation
+    Sub ChangeLanguage()
+End Interface
