@@ -25,6 +25,7 @@ Partial Class DayView
         Me.colGroup = New System.Windows.Forms.DataGridViewComboBoxColumn
         Me.mnuItem = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.mnuSeries = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuDelete = New System.Windows.Forms.ToolStripMenuItem
         CType(Me.dgvItems, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.mnuItem.SuspendLayout()
         Me.SuspendLayout()
@@ -38,6 +39,7 @@ Partial Class DayView
         '
         'dgvItems
         '
+        Me.dgvItems.AllowUserToDeleteRows = False
         Me.dgvItems.BackgroundColor = System.Drawing.SystemColors.Window
         Me.dgvItems.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colStart, Me.colEnd, Me.colText, Me.colGroup})
         Me.dgvItems.ContextMenuStrip = Me.mnuItem
@@ -58,16 +60,15 @@ Partial Class DayView
         Me.colEnd.Width = 50
         Me.colText.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
         Me.colText.Name = "colText"
-        Me.colGroup.DisplayMember = "Text"
         Me.colGroup.Name = "colGroup"
-        Me.colGroup.ValueMember = "ID"
         Me.colGroup.Width = 80
         '
         'mnuItem
         '
-        Me.mnuItem.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSeries})
+        Me.mnuItem.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSeries, Me.mnuDelete})
         Me.mnuItem.Name = "mnuItem"
         Me.mnuSeries.Name = "mnuSeries"
+        Me.mnuDelete.Name = "mnuDelete"
         '
         'DayView
         '
@@ -88,5 +89,6 @@ Partial Class DayView
     Friend WithEvents colGroup As System.Windows.Forms.DataGridViewComboBoxColumn
     Friend WithEvents mnuItem As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents mnuSeries As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDelete As System.Windows.Forms.ToolStripMenuItem
 
 End Class

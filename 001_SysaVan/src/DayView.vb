@@ -44,7 +44,6 @@ Public Class DayView
             mAllowChanges = Value
             dgvItems.ReadOnly = Not Value
             dgvItems.AllowUserToAddRows = Value
-            dgvItems.AllowUserToDeleteRows = Value
         End Set
     End Property
 
@@ -125,7 +124,9 @@ Public Class DayView
 #Region "Public Functions"
 
     Public Sub Init(ByVal pMode As String)
-        colGroup.DataSource = gCalendar.Groups
+        For Each lGroup As DataRow In gCalendar.Groups.Rows
+            colGroup.Items.Add(lGroup("Text").ToString)
+        Next
         ChangeLanguage()
         If mStoreSettings Then mGridSettings = New GridSettings(dgvItems, Me.Name)
         mInitDone = True
@@ -145,6 +146,7 @@ Public Class DayView
         colText.HeaderText = gCalendar.Localisation.Text(312)
         colGroup.HeaderText = gCalendar.Localisation.Text(313)
         mnuSeries.Text = gCalendar.Localisation.Text(314)
+        mnuDelete.Text = gCalendar.Localisation.Text(315)
         ShowHeader()
     End Sub
 
@@ -173,7 +175,7 @@ Public Class DayView
             For Each lRow As DataRow In gCalendar.Appointments.ItemsOneDay(mActDate).Rows
                 Dim lItem As New Appointment
                 lItem.FromDataRow(lRow)
-                Dim lIndex As Integer = dgvItems.Rows.Add(lItem.StartTime, lItem.EndTime, lItem.Text, CLng(lItem.Group))
+                Dim lIndex As Integer = dgvItems.Rows.Add(lItem.StartTime, lItem.EndTime, lItem.Text, GroupText(lItem.Group))
                 dgvItems.Rows(lIndex).Tag = lItem.ItemGUID
             Next
         Finally
@@ -196,6 +198,23 @@ Public Class DayView
         End If
     End Sub
 
+    ''' <summary>
+    ''' The grid shows a group by its text, the appointment holds its ID.
+    ''' </summary>
+    Private Function GroupText(ByVal pID As Integer) As String
+        For Each lGroup As DataRow In gCalendar.Groups.Rows
+            If CInt(lGroup("ID")) = pID Then Return lGroup("Text").ToString
+        Next
+        Return Nothing
+    End Function
+
+    Private Function GroupID(ByVal pText As Object) As Integer
+        For Each lGroup As DataRow In gCalendar.Groups.Rows
+            If Equals(lGroup("Text"), pText) Then Return CInt(lGroup("ID"))
+        Next
+        Return gCalendar.DefaultGroup
+    End Function
+
     Private Function StoredItem(ByVal pRow As DataGridViewRow) As Appointment
         If pRow.Tag Is Nothing Then Return Nothing
         Return gCalendar.Appointments.ItemByGuid(DirectCast(pRow.Tag, Guid))
@@ -205,18 +224,15 @@ Public Class DayView
 
 #Region "Private Events"
 
-    Private Sub dgvItems_DefaultValuesNeeded(ByVal sender As Object, ByVal e As DataGridViewRowEventArgs) Handles dgvItems.DefaultValuesNeeded
-        If gCalendar.DefaultGroup <> 0 Then e.Row.Cells(colGroup.Index).Value = CLng(gCalendar.DefaultGroup)
-    End Sub
-
     ''' <summary>
     ''' Stores a row as soon as one of its cells changes: a stored one under its ItemGUID, a new
-    ''' one as a new appointment on ActDate.
+    ''' one as a new appointment on ActDate, in the default group unless one is chosen.
     ''' </summary>
     Private Sub dgvItems_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvItems.CellValueChanged
         If mLoading OrElse e.RowIndex < 0 Then Exit Sub
         Try
             Dim lRow As DataGridViewRow = dgvItems.Rows(e.RowIndex)
+            If lRow.Tag Is Nothing AndAlso String.IsNullOrEmpty(CStr(lRow.Cells(e.ColumnIndex).Value & "")) Then Exit Sub
             Dim lItem As Appointment = StoredItem(lRow)
             If lItem Is Nothing Then
                 lItem = New Appointment
@@ -225,29 +241,44 @@ Public Class DayView
             If lRow.Cells(colStart.Index).Value IsNot Nothing Then lItem.StartTime = CDate(lRow.Cells(colStart.Index).Value)
             If lRow.Cells(colEnd.Index).Value IsNot Nothing Then lItem.EndTime = CDate(lRow.Cells(colEnd.Index).Value)
             lItem.Text = CStr(lRow.Cells(colText.Index).Value & "")
-            If lRow.Cells(colGroup.Index).Value IsNot Nothing Then lItem.Group = CInt(lRow.Cells(colGroup.Index).Value)
+            lItem.Group = GroupID(lRow.Cells(colGroup.Index).Value)
             lItem.StoreData()
+            mLoading = True
+            lRow.Cells(colGroup.Index).Value = GroupText(lItem.Group)
             lRow.Tag = lItem.ItemGUID
+            mLoading = False
         Catch ex As Exception
             Helper.ShowErr(ex)
         End Try
     End Sub
 
     ''' <summary>
-    ''' Deletes through Appointments.DeleteItem; the row stays when that returns False. A series
-    ''' delete may remove other days' entries too, so the whole week is shown anew.
+    ''' The Delete key and the menu delete the current row through Appointments.DeleteItem; the row stays when
+    ''' that returns False. A series delete may remove other days' entries too, so the whole week
+    ''' is shown anew.
     ''' </summary>
-    Private Sub dgvItems_UserDeletingRow(ByVal sender As Object, ByVal e As DataGridViewRowCancelEventArgs) Handles dgvItems.UserDeletingRow
+    Private Sub dgvItems_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dgvItems.KeyDown
+        If e.KeyCode <> Keys.Delete OrElse dgvItems.IsCurrentCellInEditMode Then Exit Sub
+        e.Handled = True
+        DeleteCurrentRow()
+    End Sub
+
+    Private Sub mnuDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDelete.Click
+        DeleteCurrentRow()
+    End Sub
+
+    Private Sub DeleteCurrentRow()
+        If Not mAllowChanges OrElse dgvItems.CurrentRow Is Nothing Then Exit Sub
         Try
-            Dim lItem As Appointment = StoredItem(e.Row)
-            If lItem Is Nothing Then Exit Sub
-            e.Cancel = Not gCalendar.Appointments.DeleteItem(lItem)
-            If Not e.Cancel AndAlso lItem.SeriesGUID <> Guid.Empty Then
-                e.Cancel = True
-                BeginInvoke(New MethodInvoker(AddressOf RefreshWeek))
+            Dim lRow As DataGridViewRow = dgvItems.CurrentRow
+            Dim lItem As Appointment = StoredItem(lRow)
+            If lItem IsNot Nothing AndAlso Not gCalendar.Appointments.DeleteItem(lItem) Then Exit Sub
+            If lItem IsNot Nothing AndAlso lItem.SeriesGUID <> Guid.Empty Then
+                RefreshWeek()
+            ElseIf Not lRow.IsNewRow Then
+                dgvItems.Rows.Remove(lRow)
             End If
         Catch ex As Exception
-            e.Cancel = True
             Helper.ShowErr(ex)
         End Try
     End Sub

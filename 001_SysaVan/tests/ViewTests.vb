@@ -69,7 +69,7 @@ Public Class ViewTests
                 Assert.Equal(2, lCalendar.Appointments.ItemsOneDay(#12/14/2026#).Rows.Count)
                 Assert.Equal("Early", lGrid.Rows(0).Cells(2).Value)
                 Assert.Equal("Late, edited", lGrid.Rows(1).Cells(2).Value)
-                Assert.Equal(CLng(lCalendar.DefaultGroup), lGrid.Rows(1).Cells(3).Value)
+                Assert.Equal("Private", lGrid.Rows(1).Cells(3).Value)
             End Using
         Next
     End Sub
