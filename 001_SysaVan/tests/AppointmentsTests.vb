@@ -53,7 +53,14 @@ Public Class AppointmentsTests
     Public Sub DeletingASingleAppointmentAsksNothing()
         Using lCalendar As Calendar = NewCalendar(NewDataBaseName())
             Dim lItem As Appointment = Store(mMonday, "Single")
+            Dim lAsked As Boolean = False
+            Dim lAnswer As EventHandler = Answer("frmDelSeries", Sub(f)
+                                                                     lAsked = True
+                                                                     f.DialogResult = DialogResult.Cancel
+                                                                 End Sub)
             Assert.True(lCalendar.Appointments.DeleteItem(lItem))
+            RemoveHandler Application.Idle, lAnswer
+            Assert.False(lAsked)
             Assert.Equal(0, lCalendar.Appointments.ItemsOneDay(mMonday).Rows.Count)
         End Using
     End Sub

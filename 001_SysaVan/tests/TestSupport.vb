@@ -21,10 +21,8 @@ Friend Module TestSupport
     ''' is created.
     ''' </summary>
     Friend Function NewCalendar(ByVal pDataBase As String) As Calendar
-        If Not File.Exists(LngPath) Then
-            Directory.CreateDirectory(Path.GetDirectoryName(LngPath))
-            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "Calendar.LNG"), LngPath)
-        End If
+        Directory.CreateDirectory(Path.GetDirectoryName(LngPath))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "Calendar.LNG"), LngPath, True)
         Return StartCalendar(pDataBase)
     End Function
 
@@ -34,9 +32,10 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
-    ''' Runs pAnswer on the next form of that type name as soon as it shows, as a user would.
+    ''' Runs pAnswer on the next form of that type name as soon as it shows, as a user would;
+    ''' returns the handler, for a test to remove it when no such form came.
     ''' </summary>
-    Friend Sub Answer(ByVal pTypeName As String, ByVal pAnswer As Action(Of Form))
+    Friend Function Answer(ByVal pTypeName As String, ByVal pAnswer As Action(Of Form)) As EventHandler
         Dim lHandler As EventHandler = Nothing
         lHandler = Sub(sender, e)
                        For Each lForm As Form In Application.OpenForms
@@ -48,6 +47,7 @@ Friend Module TestSupport
                        Next
                    End Sub
         AddHandler Application.Idle, lHandler
-    End Sub
+        Return lHandler
+    End Function
 
 End Module
