@@ -6,6 +6,36 @@ Imports Microsoft.Win32
 ''' </summary>
 Public Class CalendarTests
 
+    ''' <summary>
+    ''' The program itself, started with an empty registry under LANG=de_DE.UTF-8, creates its
+    ''' database with the German groups of text 200.
+    ''' </summary>
+    <Fact>
+    Public Sub FirstStartCreatesTheDatabaseInTheLanguageOfLang()
+        Dim lHome As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString)
+        Dim lStart As New Diagnostics.ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SysaVan.exe") & """")
+        lStart.UseShellExecute = False
+        lStart.EnvironmentVariables("HOME") = lHome
+        lStart.EnvironmentVariables("LANG") = "de_DE.UTF-8"
+        Dim lGroups As String = ""
+        Using lProgram As Diagnostics.Process = Diagnostics.Process.Start(lStart)
+            Dim lFile As String = Path.Combine(lHome, "Dorrelin", "Calendar", "Privat.CL3")
+            For lTry As Integer = 1 To 60
+                Threading.Thread.Sleep(500)
+                Try
+                    DBHelper.OpenConnection(lFile)
+                    lGroups = String.Join("|", DBHelper.DataTableSelEdit("SELECT [Text] FROM [Groups] ORDER BY [ID]").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+                    If lGroups.Length > 0 Then Exit For
+                Catch ex As Exception
+                Finally
+                    DBHelper.CloseConnection()
+                End Try
+            Next
+            lProgram.Kill()
+        End Using
+        Assert.Equal("Privat|Geschäftlich|Geburtstag|Urlaub", lGroups)
+    End Sub
+
     <Fact>
     Public Sub StartWithoutLanguageFileReportsMissingProgramFiles()
         Using NewCalendar(NewDataBaseName())

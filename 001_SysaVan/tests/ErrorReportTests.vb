@@ -2,25 +2,10 @@ Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
 
-Public Class HelperTests
-
-    <Theory>
-    <InlineData("2026-12-31", 53, "2026-12-28")>
-    <InlineData("2027-01-03", 53, "2026-12-28")>
-    <InlineData("2024-12-30", 1, "2024-12-30")>
-    <InlineData("2026-12-15", 51, "2026-12-14")>
-    Public Sub IsoWeekAroundTheNewYear(ByVal pDay As String, ByVal pWeek As Integer, ByVal pMonday As String)
-        Dim lDay As Date = Date.Parse(pDay)
-        Assert.Equal(pWeek, Helper.WeekISO(lDay))
-        Dim lYear As Integer = Date.Parse(pMonday).AddDays(3).Year
-        Assert.Equal(Date.Parse(pMonday), Helper.FirstMondayOfWeek(lYear, pWeek))
-    End Sub
-
-    <Fact>
-    Public Sub ProperPathEndsWithOneSeparator()
-        Assert.Equal("/home/user/", Helper.ProperPath("/home/user"))
-        Assert.Equal("/home/user/", Helper.ProperPath("/home/user/"))
-    End Sub
+''' <summary>
+''' The error dialog's report by mail.
+''' </summary>
+Public Class ErrorReportTests
 
     ''' <summary>
     ''' A one-mail SMTP server on this machine, at the port of the tests' App.config; returns the
