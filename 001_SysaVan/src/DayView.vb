@@ -253,9 +253,9 @@ Public Class DayView
     End Sub
 
     ''' <summary>
-    ''' The Delete key and the menu delete the current row through Appointments.DeleteItem; the row stays when
-    ''' that returns False. A series delete may remove other days' entries too, so the whole week
-    ''' is shown anew.
+    ''' The Delete key and the menu delete the current row through Appointments.DeleteItem; the
+    ''' row stays when that returns False. A series delete may remove other days' entries too, so
+    ''' the whole week is shown anew.
     ''' </summary>
     Private Sub dgvItems_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles dgvItems.KeyDown
         If e.KeyCode <> Keys.Delete OrElse dgvItems.IsCurrentCellInEditMode Then Exit Sub
