@@ -53,11 +53,11 @@ Partial Class DayView
         Me.colStart.DefaultCellStyle.Format = "t"
         Me.colStart.Name = "colStart"
         Me.colStart.ValueType = GetType(Date)
-        Me.colStart.Width = 50
+        Me.colStart.Width = 65
         Me.colEnd.DefaultCellStyle.Format = "t"
         Me.colEnd.Name = "colEnd"
         Me.colEnd.ValueType = GetType(Date)
-        Me.colEnd.Width = 50
+        Me.colEnd.Width = 65
         Me.colText.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
         Me.colText.Name = "colText"
         Me.colGroup.Name = "colGroup"

@@ -147,6 +147,7 @@ Public Class DayView
         colGroup.HeaderText = gCalendar.Localisation.Text(313)
         mnuSeries.Text = gCalendar.Localisation.Text(314)
         mnuDelete.Text = gCalendar.Localisation.Text(315)
+        dgvItems.Invalidate()
         ShowHeader()
     End Sub
 
@@ -226,10 +227,20 @@ Public Class DayView
 
     ''' <summary>
     ''' Stores a row as soon as one of its cells changes: a stored one under its ItemGUID, a new
-    ''' one as a new appointment on ActDate, in the default group unless one is chosen.
+    ''' one as a new appointment on ActDate, in the default group unless one is chosen. Mono reads
+    ''' the cells of the grid's new row as empty until their edit has ended, so that row is stored
+    ''' after that.
     ''' </summary>
     Private Sub dgvItems_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles dgvItems.CellValueChanged
         If mLoading OrElse e.RowIndex < 0 Then Exit Sub
+        If dgvItems.Rows(e.RowIndex).IsNewRow Then
+            BeginInvoke(New Action(Of DataGridViewCellEventArgs)(AddressOf StoreRow), e)
+        Else
+            StoreRow(e)
+        End If
+    End Sub
+
+    Private Sub StoreRow(ByVal e As DataGridViewCellEventArgs)
         Try
             Dim lRow As DataGridViewRow = dgvItems.Rows(e.RowIndex)
             If lRow.Tag Is Nothing AndAlso String.IsNullOrEmpty(CStr(lRow.Cells(e.ColumnIndex).Value & "")) Then Exit Sub
@@ -276,7 +287,10 @@ Public Class DayView
             If lItem IsNot Nothing AndAlso lItem.SeriesGUID <> Guid.Empty Then
                 RefreshWeek()
             ElseIf Not lRow.IsNewRow Then
+                ' Removing the row ends its edit: what that commits is not stored again.
+                mLoading = True
                 dgvItems.Rows.Remove(lRow)
+                mLoading = False
             End If
         Catch ex As Exception
             Helper.ShowErr(ex)

@@ -75,6 +75,30 @@ Public Class ViewTests
     End Sub
 
     ''' <summary>
+    ''' Under Mono a cell of the grid's new row reads empty until its edit has ended, and removing
+    ''' a row ends the edit that a click on its cell started.
+    ''' </summary>
+    <Fact>
+    Public Sub AnEntryOfOneCellIsStoredAndADeletedOneStaysDeleted()
+        Using lCalendar As Calendar = NewCalendar(NewDataBaseName())
+            lCalendar.ShowCalendar()
+            Dim lDay As DayView = Application.OpenForms.OfType(Of frmCalendar).Single.WeekView1.DayView5
+            Dim lGrid As DataGridView = lDay.dgvItems
+            lGrid.CurrentCell = lGrid.Rows(0).Cells(2)
+            lGrid.BeginEdit(True)
+            lGrid.EditingControl.Text = "Lunch"
+            lGrid.EndEdit()
+            Application.DoEvents()
+            Assert.Equal("Lunch", lCalendar.Appointments.ItemsOneDay(lDay.ActDate).Rows(0)("Text"))
+            lGrid.CurrentCell = lGrid.Rows(0).Cells(2)
+            lGrid.BeginEdit(True)
+            lDay.mnuDelete.PerformClick()
+            Application.DoEvents()
+            Assert.Equal(0, lCalendar.Appointments.ItemsOneDay(lDay.ActDate).Rows.Count)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Widths only: Mono's DataGridView does not reorder its columns reliably by DisplayIndex.
     ''' </summary>
     <Fact>
