@@ -75,25 +75,27 @@ Public Class Appointments
                 mParDeleteSeriesGUID.Value = item("SeriesGuid")
                 mParSelectStartDay.Value = item("ThisDay")
                 Dim SQL As String = "DELETE FROM [ITEMS] WHERE [SeriesGUID]=@SeriesGuid"
-                With New frmDelSeries
-                    .ShowDialog()
-                    If .DialogResult = Windows.Forms.DialogResult.Cancel Then
-                        ' False tells the caller nothing was deleted.
-                        Return False
-                    End If
-                    ' Deletes only the selected entry and leaves the rest of the series.
-                    If .RadioButton1.Checked Then
-                        Me.ItemTable.Delete()
-                        Return True
-                    End If
-                    If .RadioButton2.Checked Then
-                        'Alle Items in der Serie vor dem ausgewählten Tag löschen
-                        SQL &= " AND [ThisDay]<=@ThisDay"
-                    ElseIf .RadioButton3.Checked Then
-                        'Alle Items in der Serie nach dem ausgewählten Tag löschen
-                        SQL &= " AND [ThisDay]>=@ThisDay"
-                    End If
-                End With
+                Using lForm As New frmDelSeries
+                    With lForm
+                        .ShowDialog()
+                        If .DialogResult = Windows.Forms.DialogResult.Cancel Then
+                            ' False tells the caller nothing was deleted.
+                            Return False
+                        End If
+                        ' Deletes only the selected entry and leaves the rest of the series.
+                        If .RadioButton1.Checked Then
+                            Me.ItemTable.Delete()
+                            Return True
+                        End If
+                        If .RadioButton2.Checked Then
+                            'Alle Items in der Serie vor dem ausgewählten Tag löschen
+                            SQL &= " AND [ThisDay]<=@ThisDay"
+                        ElseIf .RadioButton3.Checked Then
+                            'Alle Items in der Serie nach dem ausgewählten Tag löschen
+                            SQL &= " AND [ThisDay]>=@ThisDay"
+                        End If
+                    End With
+                End Using
                 ' If no radio button is checked, SQL is left unfiltered and the whole series is
                 ' deleted.
                 mCommandDeleteSeries.CommandText = SQL
@@ -155,6 +157,7 @@ Public Class Appointments
             End If
             p.ToDataRow(dtr)
             Me.ItemTable.Update()
+            p.RowID = CLng(dtr("ID"))
         Catch ex As Exception
             ex.Source = mClassName & "ItemByGuid." & ex.Source
             Throw ex
@@ -200,6 +203,7 @@ Public Class Appointments
             Dim vDayFilter As Int32 = 0
             Dim ii As Int32 = 0
             Dim jj As Int32
+            Dim kk As Int32 = 0
 
             Select Case pType
                 Case Appointment.e_AppointmentType.eAT_Daily
@@ -222,12 +226,17 @@ Public Class Appointments
                 Case Appointment.e_AppointmentType.eAT_QuarterYear
                     vInterval = "q"
             End Select
-            If vInterval.Length = 0 Then Exit Sub
+            If vInterval.Length = 0 Then
+                DBHelper.RollBackTransaction()
+                Exit Sub
+            End If
 
             While True
-                ' Each step adds to the previous result, not to the base day. With pInterval zero
-                ' or less the date never passes pUpto, and only the pNumber limit ends the loop.
-                vThisDay = DateAdd(vInterval, pInterval, vThisDay)
+                ' Each step counts from the base day, so a monthly series from the 31st keeps the
+                ' month's end. With pInterval zero or less the date never passes pUpto, and only
+                ' the pNumber limit ends the loop.
+                kk += 1
+                vThisDay = DateAdd(vInterval, pInterval * kk, dtr("ThisDay"))
 
                 If vThisDay > pUpto Then Exit While
                 ' vCopy True means the day is skipped, not copied.
@@ -310,6 +319,11 @@ Public Class Appointments
                 If mCommandByGUID IsNot Nothing Then
                     mCommandByGUID.Dispose()
                     mCommandByGUID = Nothing
+                End If
+
+                If mCommandExistByGUID IsNot Nothing Then
+                    mCommandExistByGUID.Dispose()
+                    mCommandExistByGUID = Nothing
                 End If
 
                 If mCommandDeleteSeries IsNot Nothing Then

@@ -16,6 +16,7 @@ Public Class Calendar
         ' Key anlegen 
         Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(mRegKeyBase)
         key.SetValue("UILang", pLanguageID)
+        key.Close()
         gCalendar = Me
         InitRTM(True)
     End Sub
@@ -204,6 +205,7 @@ Public Class Calendar
 
             'Datenbankpfad aus der Registry holen
             mDataBaseName = lRegKey.GetValue("DataBase", "").ToString
+            lRegKey.Close()
 
             If pAutoCreateDB Then
                 If mDataBaseName.Length > 0 Then
@@ -232,7 +234,8 @@ Public Class Calendar
             DBHelper.OpenConnection(mDataBaseName)
         Catch ex As Exception
             Dim lRegKey As RegistryKey = Registry.CurrentUser.CreateSubKey(mRegKeyBase)
-            lRegKey.DeleteValue("DataBase")
+            lRegKey.DeleteValue("DataBase", False)
+            lRegKey.Close()
             ex.Source = mClassName & "InitRTM." & ex.Source
             Throw ex
         End Try
@@ -258,7 +261,8 @@ Public Class Calendar
 
         Catch ex As Exception
             Dim lRegKey As RegistryKey = Registry.CurrentUser.CreateSubKey(mRegKeyBase)
-            lRegKey.DeleteValue("DataBase")
+            lRegKey.DeleteValue("DataBase", False)
+            lRegKey.Close()
             ex.Source = mClassName & "InitRTM." & ex.Source
             Throw ex
         End Try
@@ -316,6 +320,7 @@ Public Class Calendar
                 mDataBaseName = FileName
                 Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(mRegKeyBase)
                 key.SetValue("DataBase", FileName)
+                key.Close()
                 If Not File.Exists(mDataBaseName) Then
                     Me.CreateDataBase()
                 End If
@@ -331,7 +336,7 @@ Public Class Calendar
     End Function
 
     Private Sub CreateDataBase()
-        Dim con As Data.SQLite.SQLiteConnection
+        Dim con As Data.SQLite.SQLiteConnection = Nothing
         Try
             con = New Data.SQLite.SQLiteConnection
             With con
@@ -430,6 +435,8 @@ Public Class Calendar
             tnx.Commit()
             con.Close()
         Catch ex As Exception
+            ' Closing the connection rolls back what the transaction holds and frees the file.
+            If con IsNot Nothing Then con.Close()
             ex.Source = mClassName & "..CreateDataBase." & ex.Source
             Throw ex
         End Try
@@ -462,6 +469,7 @@ Public Class Calendar
         Try
             Dim dlg As New frmChooseLanguage
             dlg.ShowDialog()
+            dlg.Dispose()
             dlg = Nothing
             If Not mFrmCalendar Is Nothing Then
                 'Frmcalendar rekursiv durchgehen!!

@@ -20,10 +20,13 @@ Public Class GridSettings
 
     ''' <summary>
     ''' The record key is a hash of grid, layout and item names, so changing GridName or LayoutName
-    ''' after saving points at other rows.
+    ''' after saving points at other rows. SHA-1 gives the same key in every process and on every
+    ''' platform, which String.GetHashCode does not.
     ''' </summary>
-    Private Function ID(ByVal ItemName As String) As Integer
-        Return (GridName & LayoutName & ItemName).GetHashCode
+    Private Function ID(ByVal ItemName As String) As Long
+        Using lHash As Security.Cryptography.SHA1 = Security.Cryptography.SHA1.Create()
+            Return BitConverter.ToInt64(lHash.ComputeHash(System.Text.Encoding.UTF8.GetBytes(GridName & LayoutName & ItemName)), 0)
+        End Using
     End Function
 
     Property HandledDataGridView() As DataGridView

@@ -46,6 +46,12 @@ Public Class AppointmentsTests
             Assert.Equal(1, lRows.Rows.Count)
             Assert.Equal("Dentist, later", lRows.Rows(0)("Text"))
             Assert.True(IsDBNull(lRows.Rows(0)("SeriesGUID")))
+            ' A new appointment stored twice is still one row.
+            Dim lNew As New Appointment
+            lNew.ThisDay = mMonday.AddDays(1)
+            lNew.StoreData()
+            lNew.StoreData()
+            Assert.Equal(1, lCalendar.Appointments.ItemsOneDay(mMonday.AddDays(1)).Rows.Count)
         End Using
     End Sub
 
@@ -94,6 +100,9 @@ Public Class AppointmentsTests
             lCalendar.Appointments.ItemTable()
             Assert.ThrowsAny(Of Exception)(Sub() lCalendar.Appointments.AddSeries(lBase.RowID, Appointment.e_AppointmentType.eAT_Daily, 1000000, Date.MaxValue, 10))
             Assert.Equal("14", Days())
+            Assert.Equal(Guid.Empty, lCalendar.Appointments.ItemByGuid(lBase.ItemGUID).SeriesGUID)
+            ' The single type makes no series, and the base row stays single.
+            lCalendar.Appointments.AddSeries(lBase.RowID, Appointment.e_AppointmentType.eAT_Single, 1, Date.MaxValue, 10)
             Assert.Equal(Guid.Empty, lCalendar.Appointments.ItemByGuid(lBase.ItemGUID).SeriesGUID)
         End Using
     End Sub
