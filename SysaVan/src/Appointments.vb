@@ -195,15 +195,14 @@ Public Class Appointments
             dtr("SeriesGUID") = dtr("ItemGuid")
             mItemTable.Update()
 
-            Dim vCopy As Boolean
-            Dim lThisDay As Date
+            Dim vSkip As Boolean
 
             Dim vInterval As String = ""
             Dim vThisDay As Date = dtr("ThisDay")
             Dim vDayFilter As Int32 = 0
-            Dim ii As Int32 = 0
-            Dim jj As Int32
-            Dim kk As Int32 = 0
+            Dim vAccepted As Int32 = 0
+            Dim vCreated As Int32
+            Dim vStep As Int32 = 0
 
             Select Case pType
                 Case Appointment.e_AppointmentType.eAT_Daily
@@ -235,12 +234,11 @@ Public Class Appointments
                 ' Each step counts from the base day, so a monthly series from the 31st keeps the
                 ' month's end. With pInterval zero or less the date never passes pUpto, and only
                 ' the pNumber limit ends the loop.
-                kk += 1
-                vThisDay = DateAdd(vInterval, pInterval * kk, dtr("ThisDay"))
+                vStep += 1
+                vThisDay = DateAdd(vInterval, pInterval * vStep, dtr("ThisDay"))
 
                 If vThisDay > pUpto Then Exit While
-                ' vCopy True means the day is skipped, not copied.
-                vCopy = False
+                vSkip = False
 
                 Select Case vDayFilter
                     Case 1 'Mo-FR
@@ -249,27 +247,27 @@ Public Class Appointments
                         Select Case Weekday(vThisDay, vbMonday)
                             Case 1 To 5
                             Case Else
-                                vCopy = True
+                                vSkip = True
                         End Select
                     Case 2 'Mo-SA
                         Select Case Weekday(vThisDay, vbMonday)
                             Case 1 To 6
                             Case Else
-                                vCopy = True
+                                vSkip = True
                         End Select
                     Case 3 'SA-SO
                         Select Case Weekday(vThisDay, vbMonday)
                             Case 6, 7
                             Case Else
-                                vCopy = True
+                                vSkip = True
                         End Select
                 End Select
 
-                If vCopy = False Then
-                    ii += 1
-                    ' ii counts accepted days. The pNumber check comes before the row is created,
-                    ' so pNumber 3 yields at most 3 new rows, and 0 yields none.
-                    If ii > pNumber Then Exit While
+                If vSkip = False Then
+                    vAccepted += 1
+                    ' The pNumber check comes before the row is created, so pNumber 3 yields at
+                    ' most 3 new rows, and 0 yields none.
+                    If vAccepted > pNumber Then Exit While
 
                     Dim dtNew As DataRow
                     dtNew = ItemTable.NewRecord
@@ -281,9 +279,7 @@ Public Class Appointments
                     dtNew("AlertType") = dtr("AlertType")
                     dtNew("Group") = dtr("Group")
                     ItemTable.Update()
-                    ' jj is the number of rows actually created and is the count shown in the
-                    ' message.
-                    jj += 1
+                    vCreated += 1
                 End If
             End While
 
@@ -291,10 +287,7 @@ Public Class Appointments
             ' row's SeriesGUID change together with the copies.
             DBHelper.CommitTransaction()
 
-            Dim vS As String
-            vS = gCalendar.Localisation.Text(149)
-            vS = String.Format(vS, jj)
-            MsgBox(vS, vbInformation, gCalendar.Localisation.Text(108))
+            MsgBox(String.Format(gCalendar.Localisation.Text(149), vCreated), vbInformation, gCalendar.Localisation.Text(108))
 
         Catch ex As Exception
             DBHelper.RollBackTransaction()
