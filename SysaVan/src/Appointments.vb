@@ -83,14 +83,14 @@ Public Class Appointments
                             Return False
                         End If
                         ' Deletes only the selected entry and leaves the rest of the series.
-                        If .RadioButton1.Checked Then
+                        If .optThisEntry.Checked Then
                             Me.ItemTable.Delete()
                             Return True
                         End If
-                        If .RadioButton2.Checked Then
+                        If .optEarlierEntries.Checked Then
                             'Alle Items in der Serie vor dem ausgewählten Tag löschen
                             SQL &= " AND [ThisDay]<=@ThisDay"
-                        ElseIf .RadioButton3.Checked Then
+                        ElseIf .optLaterEntries.Checked Then
                             'Alle Items in der Serie nach dem ausgewählten Tag löschen
                             SQL &= " AND [ThisDay]>=@ThisDay"
                         End If

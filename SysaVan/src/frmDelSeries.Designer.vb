@@ -4,33 +4,33 @@ Partial Class frmDelSeries
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.RadioButton1 = New System.Windows.Forms.RadioButton
-        Me.RadioButton2 = New System.Windows.Forms.RadioButton
-        Me.RadioButton3 = New System.Windows.Forms.RadioButton
-        Me.RadioButton4 = New System.Windows.Forms.RadioButton
+        Me.optThisEntry = New System.Windows.Forms.RadioButton
+        Me.optEarlierEntries = New System.Windows.Forms.RadioButton
+        Me.optLaterEntries = New System.Windows.Forms.RadioButton
+        Me.optWholeSeries = New System.Windows.Forms.RadioButton
         Me.cmdOK = New System.Windows.Forms.Button
         Me.cmdCancel = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
-        'RadioButton1 .. RadioButton4
+        'optThisEntry .. optWholeSeries
         '
-        Me.RadioButton1.Checked = True
-        Me.RadioButton1.Location = New System.Drawing.Point(12, 12)
-        Me.RadioButton1.Name = "RadioButton1"
-        Me.RadioButton1.Size = New System.Drawing.Size(330, 22)
-        Me.RadioButton1.TabIndex = 0
-        Me.RadioButton2.Location = New System.Drawing.Point(12, 38)
-        Me.RadioButton2.Name = "RadioButton2"
-        Me.RadioButton2.Size = New System.Drawing.Size(330, 22)
-        Me.RadioButton2.TabIndex = 1
-        Me.RadioButton3.Location = New System.Drawing.Point(12, 64)
-        Me.RadioButton3.Name = "RadioButton3"
-        Me.RadioButton3.Size = New System.Drawing.Size(330, 22)
-        Me.RadioButton3.TabIndex = 2
-        Me.RadioButton4.Location = New System.Drawing.Point(12, 90)
-        Me.RadioButton4.Name = "RadioButton4"
-        Me.RadioButton4.Size = New System.Drawing.Size(330, 22)
-        Me.RadioButton4.TabIndex = 3
+        Me.optThisEntry.Checked = True
+        Me.optThisEntry.Location = New System.Drawing.Point(12, 12)
+        Me.optThisEntry.Name = "optThisEntry"
+        Me.optThisEntry.Size = New System.Drawing.Size(330, 22)
+        Me.optThisEntry.TabIndex = 0
+        Me.optEarlierEntries.Location = New System.Drawing.Point(12, 38)
+        Me.optEarlierEntries.Name = "optEarlierEntries"
+        Me.optEarlierEntries.Size = New System.Drawing.Size(330, 22)
+        Me.optEarlierEntries.TabIndex = 1
+        Me.optLaterEntries.Location = New System.Drawing.Point(12, 64)
+        Me.optLaterEntries.Name = "optLaterEntries"
+        Me.optLaterEntries.Size = New System.Drawing.Size(330, 22)
+        Me.optLaterEntries.TabIndex = 2
+        Me.optWholeSeries.Location = New System.Drawing.Point(12, 90)
+        Me.optWholeSeries.Name = "optWholeSeries"
+        Me.optWholeSeries.Size = New System.Drawing.Size(330, 22)
+        Me.optWholeSeries.TabIndex = 3
         '
         'cmdOK
         '
@@ -54,10 +54,10 @@ Partial Class frmDelSeries
         Me.AcceptButton = Me.cmdOK
         Me.CancelButton = Me.cmdCancel
         Me.ClientSize = New System.Drawing.Size(354, 163)
-        Me.Controls.Add(Me.RadioButton1)
-        Me.Controls.Add(Me.RadioButton2)
-        Me.Controls.Add(Me.RadioButton3)
-        Me.Controls.Add(Me.RadioButton4)
+        Me.Controls.Add(Me.optThisEntry)
+        Me.Controls.Add(Me.optEarlierEntries)
+        Me.Controls.Add(Me.optLaterEntries)
+        Me.Controls.Add(Me.optWholeSeries)
         Me.Controls.Add(Me.cmdOK)
         Me.Controls.Add(Me.cmdCancel)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -68,10 +68,10 @@ Partial Class frmDelSeries
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
-    Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
-    Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
-    Friend WithEvents RadioButton4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optThisEntry As System.Windows.Forms.RadioButton
+    Friend WithEvents optEarlierEntries As System.Windows.Forms.RadioButton
+    Friend WithEvents optLaterEntries As System.Windows.Forms.RadioButton
+    Friend WithEvents optWholeSeries As System.Windows.Forms.RadioButton
     Friend WithEvents cmdOK As System.Windows.Forms.Button
     Friend WithEvents cmdCancel As System.Windows.Forms.Button
 End Class

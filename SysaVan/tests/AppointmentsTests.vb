@@ -111,10 +111,10 @@ Public Class AppointmentsTests
     ''' A daily series of five days, Monday to Friday; the Wednesday entry is deleted.
     ''' </summary>
     <Theory>
-    <InlineData("RadioButton1", True, "14,15,17,18")>
-    <InlineData("RadioButton2", True, "17,18")>
-    <InlineData("RadioButton3", True, "14,15")>
-    <InlineData("RadioButton4", True, "")>
+    <InlineData("optThisEntry", True, "14,15,17,18")>
+    <InlineData("optEarlierEntries", True, "17,18")>
+    <InlineData("optLaterEntries", True, "14,15")>
+    <InlineData("optWholeSeries", True, "")>
     <InlineData("Cancel", False, "14,15,16,17,18")>
     Public Sub SeriesDeleteRemovesTheChosenEntries(ByVal pChoice As String, ByVal pDeleted As Boolean, ByVal pLeft As String)
         Using lCalendar As Calendar = NewCalendar(NewDataBaseName())
