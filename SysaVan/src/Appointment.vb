@@ -89,7 +89,7 @@ Public Class Appointment
         Set(ByVal value As DateTime)
             ' Both limits compare full date-times, so 12/31/2100 at 00:01 is already rejected,
             ' while any time on 1/1/1980 passes.
-            If value < #1/1/1980# Or value > #12/31/2100# Then
+            If value < Calendar.cMINDATE Or value > Calendar.cMAXDATE Then
                 Throw New System.ArgumentException("Illegal Value for 'ThisDay'")
             End If
             mThisDay = value

@@ -58,8 +58,8 @@ Public Class WeekView
             Dim lFirstDayOfWeek As Date = Helper.FirstMondayOfWeek(lYear, lWeek)
             ' Week and year are joined with no separator, so FormatWeekPart must supply it. With
             ' the defaults, week 5 of 2025 shows "05 .KW, 2025".
-            lblWeek.Text = CStr(Format(lWeek, Me.FormatWeekPart)) + _
-                CStr(Format(lYear, Me.FormatYearPart))
+            lblWeek.Text = Format(lWeek, Me.FormatWeekPart) + _
+                Format(lYear, Me.FormatYearPart)
             DayView1.ActDate = lFirstDayOfWeek
             DayView2.ActDate = DateAdd(DateInterval.Day, 1, lFirstDayOfWeek)
             DayView3.ActDate = DateAdd(DateInterval.Day, 2, lFirstDayOfWeek)
@@ -174,8 +174,7 @@ Public Class WeekView
         Catch lException As Exception
             ' The class and method are prefixed to Source so the rethrown error shows where it
             ' passed through.
-            lException.Source = "" + _
-                mClassName + "Init." + lException.Source
+            lException.Source = mClassName + "Init." + lException.Source
             Throw lException
         End Try
     End Sub
@@ -192,8 +191,7 @@ Public Class WeekView
             DayView6.ShutDown()
             DayView7.ShutDown()
         Catch lException As Exception
-            lException.Source = "" + _
-                mClassName + "ShutDown." + lException.Source
+            lException.Source = mClassName + "ShutDown." + lException.Source
             Throw lException
         End Try
     End Sub
