@@ -106,7 +106,7 @@ Public Class Appointments
         Catch ex As Exception
             ' Source is prefixed with class and method name before rethrowing. Each catch level
             ' adds its own prefix.
-            ex.Source = mClassName & "ItemTable." & ex.Source
+            ex.Source = mClassName & "DeleteItem." & ex.Source
             Throw ex
         End Try
     End Function
@@ -159,7 +159,7 @@ Public Class Appointments
             Me.ItemTable.Update()
             p.RowID = CLng(dtr("ID"))
         Catch ex As Exception
-            ex.Source = mClassName & "ItemByGuid." & ex.Source
+            ex.Source = mClassName & "UpdateItem." & ex.Source
             Throw ex
         End Try
     End Sub

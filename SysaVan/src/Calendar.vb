@@ -36,7 +36,7 @@ Public Class Calendar
     Private mLocalisation As Localisation = Nothing
     Private Const mClassName As String = ".Calendar."
     Private Const mRegKeyBase As String = "software\dorrelin\calendar"
-    Private mAppointMents As Appointments
+    Private mAppointments As Appointments
     Private mGroups As Groups
     Private mFrmCalendar As frmCalendar
     Private mBolShuttingDown As Boolean
@@ -90,7 +90,7 @@ Public Class Calendar
                 mFrmCalendar.Focus()
             End If
         Catch ex As Exception
-            ex.Source = mClassName & "InitRTM." & ex.Source
+            ex.Source = mClassName & "ShowCalendar." & ex.Source
             Throw ex
         End Try
     End Sub
@@ -103,8 +103,8 @@ Public Class Calendar
 
     Public ReadOnly Property Appointments() As Appointments
         Get
-            If mAppointMents Is Nothing Then mAppointMents = New Appointments
-            Return mAppointMents
+            If mAppointments Is Nothing Then mAppointments = New Appointments
+            Return mAppointments
         End Get
     End Property
 
@@ -517,9 +517,9 @@ Public Class Calendar
                     mGroups.Dispose()
                     mGroups = Nothing
                 End If
-                If Not mAppointMents Is Nothing Then
-                    mAppointMents.Dispose()
-                    mAppointMents = Nothing
+                If Not mAppointments Is Nothing Then
+                    mAppointments.Dispose()
+                    mAppointments = Nothing
                 End If
 
                 DBHelper.CloseConnection()

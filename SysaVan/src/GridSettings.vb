@@ -109,12 +109,12 @@ Public Class GridSettings
 			Delete()
             ' Integer division, so a 500 pixel grid with 3 columns gives 166 each and 2 pixels go
             ' unused. Zero columns throws.
-            Dim LIndex As Integer = mDataGridView.Width \ mDataGridView.Columns.Count
+            Dim LWidth As Integer = mDataGridView.Width \ mDataGridView.Columns.Count
 			For Each col As DataGridViewColumn In mDataGridView.Columns
 				With col
                     ' Puts the columns back in collection order.
                     .DisplayIndex = .Index
-                    .Width = LIndex
+                    .Width = LWidth
                 End With
 			Next
 		Catch ex As Exception
