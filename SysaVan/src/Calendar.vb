@@ -530,15 +530,12 @@ Public Class Calendar
         bolInDispose = False
     End Sub
 
-#Region " IDisposable Support "
     ' Dieser Code wird von Visual Basic hinzugefügt, um das Dispose-Muster richtig zu implementieren.
     Public Sub Dispose() Implements IDisposable.Dispose
         ' Do not change this code.  Put cleanup code in Dispose(ByVal disposing As Boolean) above.
         Dispose(True)
         GC.SuppressFinalize(Me)
     End Sub
-#End Region
-
 
 #End Region
 
