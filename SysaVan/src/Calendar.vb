@@ -241,13 +241,13 @@ Public Class Calendar
         End Try
 
         Try
-            Dim lTble As dbTable
+            Dim lTable As dbTable
             Try
-                lTble = New dbTable("Version")
+                lTable = New dbTable("Version")
             Catch ex As Exception
                 Throw New Exception(mLocalisation.Text(101))
             End Try
-            Dim lRec As DataRow = lTble.Record(1)
+            Dim lRec As DataRow = lTable.Record(1)
             If lRec Is Nothing Then
                 Throw New Exception(mLocalisation.Text(102))
             Else
